@@ -31,7 +31,7 @@ Partial Friend Class WorkspaceDlgA
 	End Sub
 
 	Private Sub WorkspaceDlgA_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        WorkspaceDlgA.DefInstance.Text = LoadResString(111)
+        Me.Text = LoadResString(111)
 
         OKButton.Text = LoadResString(108)
         CancelButton_Renamed.Text = LoadResString(107)
