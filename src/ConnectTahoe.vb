@@ -277,6 +277,7 @@ Public Class ConnectTahoe
 			ConnectDialog.DefInstance.Timer1.Enabled = True
 			nHandle = ConnectDialog.DefInstance.Handle.ToInt32
 			SetTopWindow(nHandle)
+			ConnectDialog.DefInstance.Enabled = True
 
 			ConnectDialog.DefInstance.ShowDialog()
 			If TahoeServerClass.TimerResult Then
@@ -464,6 +465,7 @@ Public Class ConnectTahoe
 					Dim nHandle As Integer
 					nHandle = ConnectDialog.DefInstance.Handle.ToInt32
 					SetTopWindow(nHandle)
+					ConnectDialog.DefInstance.Enabled = True
 					ConnectDialog.DefInstance.Visible = False
 					' DefInstance is shared with ConnectOpen, which may have grown Label1 and the
 					' form to two lines. Save resets the single-line layout (label 257x15, client
@@ -498,6 +500,7 @@ Public Class ConnectTahoe
 					Dim nHandle As Integer
 					nHandle = ConnectDialog.DefInstance.Handle.ToInt32
 					SetTopWindow(nHandle)
+					ConnectDialog.DefInstance.Enabled = True
 					ConnectDialog.DefInstance.Label1.Size = New System.Drawing.Size(257, 15)
 					ConnectDialog.DefInstance.Label1.Location = New System.Drawing.Point(16, 15)
 					ConnectDialog.DefInstance.ClientSize = New System.Drawing.Size(283, 39)
