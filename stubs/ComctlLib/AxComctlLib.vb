@@ -27,7 +27,7 @@ Namespace Global.AxComctlLib
 
 		Public ReadOnly Property SelectedItem() As ComctlLib.Node
 			Get
-				If SelectedNode IsNot Nothing Then SelectedItem = SelectedNode.Tag
+				SelectedItem = If(SelectedNode Is Nothing, Nothing, SelectedNode.Tag)
 			End Get
 		End Property
 
@@ -67,7 +67,7 @@ Namespace Global.AxComctlLib
 
 		Public ReadOnly Property SelectedItem() As ComctlLib.ListItem
 			Get
-				If SelectedItems.Count > 0 Then SelectedItem = SelectedItems(0).Tag
+				SelectedItem = If(SelectedItems.Count = 0, Nothing, SelectedItems(0).Tag)
 			End Get
 		End Property
 
