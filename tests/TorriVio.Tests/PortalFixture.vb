@@ -21,17 +21,23 @@ Public Class PortalFixture
 		File.WriteAllText(Path.Combine(Site, "alice/Docs/note.txt"), "note")
 		Dim Users As String = Path.Combine(Site, "users.txt")
 		File.WriteAllLines(Users, {"alice:secret", "bob:pw2", "CORP\carol:pw3"})
+		If Listening() Then Throw New InvalidOperationException("Port 80 is in use: stop the server there first.")
 		Server = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PortalServer.exe") & """ """ & Site & """ """ & Users & """") With {.UseShellExecute = False})
 		For Try_ As Integer = 1 To 100
-			Try
-				Using Probe As New Net.Sockets.TcpClient("localhost", 80)
-				End Using
-				Exit For
-			Catch
-				Threading.Thread.Sleep(100)
-			End Try
+			If Listening() Then Exit For
+			Threading.Thread.Sleep(100)
 		Next
 	End Sub
+
+	Private Shared Function Listening() As Boolean
+		Try
+			Using Probe As New Net.Sockets.TcpClient("localhost", 80)
+			End Using
+			Return True
+		Catch
+			Return False
+		End Try
+	End Function
 
 	''' <summary>A ConnectTahoe connected as alice, without dialogs, with her workspace set.</summary>
 	Public Function Connected() As ConnectTahoe
