@@ -16,6 +16,7 @@ Public Class DialogTests
 		AddHandler Dialog.VisibleChanged, Sub() If Dialog.Visible Then Seen = Dialog.Text & "|" & Dialog.Label1.Text
 		Assert.True(Connect.ConnectOpen("localhost", "alice", "", "secret"))
 		Assert.Equal("接続中|接続しています...", Seen)
+		Assert.Equal(0, Connect.ConnectOpenEx("localhost", "alice", "", "secret"))
 		Assert.False(Connect.ConnectOpen("localhost", "alice", "", "wrong"))
 		Assert.Equal(CInt(TahoeErrorCode.NoWebService), Connect.GetLastError())
 	End Sub
@@ -30,6 +31,10 @@ Public Class DialogTests
 		Assert.True(Connect.SaveFile("Docs", Portal.LocalFolder, Portal.LocalFile("shown.txt", "s")))
 		Assert.Equal("保存中", Seen)
 		Assert.Equal("s", Portal.OnServer("alice/Docs/shown.txt"))
+		Assert.Equal(0, Connect.ConnectOpenEx("localhost", "alice", "", "secret"))
+		Assert.True(Connect.SetWorkspaceEx(0, "alice"))
+		Assert.True(Connect.SaveFileEx(0, "Docs", Portal.LocalFolder, Portal.LocalFile("shownex.txt", "x")))
+		Assert.Equal("x", Portal.OnServer("alice/Docs/shownex.txt"))
 		Assert.False(Connect.SaveFile("Docs", Portal.LocalFolder, Portal.LocalFile("note.txt", "n")))
 		Assert.Equal(CInt(TahoeErrorCode.FileCannotbeOverWrite), Connect.GetLastError())
 	End Sub
@@ -67,6 +72,13 @@ Public Class DialogTests
 		Assert.Equal("Docs", Connect.SelectWorkspace)
 		Dialogs.WhenShown(Of WorkspaceDlgA)(Sub(Dialog) Dialog.CancelButton_Renamed.PerformClick())
 		Assert.False(Connect.WorkspaceDialogA())
+		Assert.Equal(0, Connect.ConnectOpenEx("localhost", "alice", "", "secret"))
+		Dialogs.WhenShown(Of WorkspaceDlgA)(Sub(Dialog)
+			Dialogs.ClickNode(Dialog.TreeView1, 2)
+			Dialog.OKButton.PerformClick()
+		End Sub)
+		Assert.True(Connect.WorkspaceDialogExA(0))
+		Assert.Equal("alice", Connect.SelectWorkspace)
 	End Sub
 
 	<Fact>
@@ -86,7 +98,9 @@ Public Class DialogTests
 			Dialogs.ClickNode(Dialog.TreeView1, 2)
 			Dialog.OKButton.PerformClick()
 		End Sub)
-		Assert.True(Connect.FolderDialogB())
+		Assert.Equal(0, Connect.ConnectOpenEx("localhost", "alice", "", "secret"))
+		Assert.True(Connect.FolderDialogExB(0))
+		Assert.Equal("alice", Connect.SelectWorkspace)
 		Assert.Equal("", Connect.SelectFolder)
 	End Sub
 End Class
