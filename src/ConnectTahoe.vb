@@ -260,7 +260,7 @@ Public Class ConnectTahoe
 		TahoeServerClass.Password = Password
 
 		If Domain <> "" Then
-			TahoeServerClass.LoginUser = Domain & "/" & UserName
+			TahoeServerClass.LoginUser = Domain & "\" & UserName
 		Else
 			TahoeServerClass.LoginUser = UserName
 		End If
@@ -321,7 +321,7 @@ Public Class ConnectTahoe
 		ServerClass1 = Nothing
 	End Sub
 	Public Function ConnectCloseEx(ByVal Handle As Short) As Boolean
-		If Handle = 0 Or arrServerClass(Handle).HostName = "" Then
+		If Handle <> 0 OrElse arrServerClass(Handle).HostName = "" Then
 			ConnectCloseEx = False
 		Else
 			arrServerClass(0).ConnectClose()

@@ -55,6 +55,12 @@ Friend Class ServerClass1
 		' A failed signal drops the service, so later calls raise until ConnectOpen succeeds.
 		If ConnectOpen = False Then
 			m_serConnectService = Nothing
+		Else
+			' The one workspace SetWorkspace accepts: the user's own personal site.
+			ReDim arrWorkspace(0)
+			arrWorkspace(0).WorkName = strlogonUser
+			arrWorkspace(0).URL = "http://" & HostName & "/" & AFFIX_PERSONAL & "/" & strlogonUser
+			WorkspaceCount = "1"
 		End If
 		Exit Function
 
@@ -209,6 +215,10 @@ FunctionErrorTrap:
 				End If
 			Else
 				SaveFile = True
+				' Then a check-in and a publish when the host asks for them; a failure there
+				' fails the save with that call's code.
+				If Connect.AddCheckIn Then SaveFile = CheckIn(Folder, File)
+				If SaveFile And Connect.AddPublish Then SaveFile = Publish(Folder, File)
 			End If
 		End If
 	End Function

@@ -130,4 +130,40 @@ Public Class PortalTests
 		Assert.Equal(CInt(TahoeErrorCode.CheckOutBeforeSave), Connect.GetLastErrorEx(0))
 		Assert.Equal(-1, Connect.ConnectOpenEx("localhost", "alice", "", "wrong"))
 	End Sub
+
+	<Fact>
+	Public Sub GetWorkspaceListsTheUsersOwnWorkspace()
+		Dim Connect As ConnectTahoe = Portal.Connected()
+		Dim Workspace As String = "", Description As String = ""
+		Assert.True(Connect.GetWorkspace(0, Workspace, Description))
+		Assert.Equal("alice", Workspace)
+		Assert.False(Connect.GetWorkspace(1, Workspace, Description))
+		Assert.Equal(0, Connect.ConnectOpenEx("localhost", "alice", "", "secret"))
+		Assert.True(Connect.GetWorkspaceEx(0, 0, Workspace, Description))
+	End Sub
+
+	<Fact>
+	Public Sub SaveFileChecksInAndPublishesWhenAsked()
+		Dim Connect As ConnectTahoe = Portal.Connected()
+		Connect.AddCheckIn = True
+		Connect.AddPublish = True
+		Assert.True(Connect.SaveFile("Docs", Portal.LocalFolder, Portal.LocalFile("added.txt", "a")))
+		Assert.Equal(CShort(FileStatus.Normal), Connect.IsFileStatus("Docs", "added.txt"))
+		Assert.Equal(1, Connect.GetVersionID("Docs", "added.txt"))
+		Connect.AddCheckIn = False
+		Assert.False(Connect.SaveFile("Docs", Portal.LocalFolder, Portal.LocalFile("unpublished.txt", "u")))
+		Assert.Equal(CInt(TahoeErrorCode.CheckOutBeforeSave), Connect.GetLastError())
+	End Sub
+
+	<Fact>
+	Public Sub TheExSessionTakesADomainAndCloses()
+		Dim Connect As New ConnectTahoe()
+		Connect.ShowDialog = False
+		Assert.Equal(0, Connect.ConnectOpenEx("localhost", "carol", "CORP", "pw3"))
+		Assert.True(Connect.SetWorkspaceEx(0, "carol"))
+		Assert.True(Connect.SaveFileEx(0, "Docs", Portal.LocalFolder, Portal.LocalFile("carol.txt", "c")))
+		Assert.Equal(CShort(FileStatus.LockByMe), Connect.IsFileStatusEx(0, "Docs", "carol.txt"))
+		Assert.False(Connect.ConnectCloseEx(1))
+		Assert.True(Connect.ConnectCloseEx(0))
+	End Sub
 End Class
