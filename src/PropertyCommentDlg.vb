@@ -1,10 +1,9 @@
 Option Strict Off
 Option Explicit On
-Imports VB = Microsoft.VisualBasic
 Imports Microsoft.VisualBasic.Compatibility
 ''' <summary>
-''' Edits one comment box property, over several lines; the result goes back to the ProfileDlg through its OKFlag and
-''' EditData.
+''' Edits one comment box property, over several lines; the result goes back to the ProfileDlg
+''' through its OKFlag and EditData.
 ''' </summary>
 Friend Class PropertyCommentDlg
 	Inherits System.Windows.Forms.Form

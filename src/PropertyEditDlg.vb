@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports VB = Microsoft.VisualBasic
 Imports Microsoft.VisualBasic.Compatibility
 ''' <summary>
 ''' Edits one text property; the result goes back to the ProfileDlg through its OKFlag and

@@ -16,7 +16,6 @@ Namespace Global.AxComctlLib
 
 		Public Sub New()
 			NodeList = New ComctlLib.Nodes(MyBase.Nodes)
-			HideSelection = False
 		End Sub
 
 		Public Shadows ReadOnly Property Nodes() As ComctlLib.Nodes

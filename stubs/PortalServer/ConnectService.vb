@@ -10,7 +10,6 @@ Friend Class FileState
 	Public Title As String = ""
 	Public Keywords As String = ""
 	Public Description As String = ""
-	Public Published As Boolean
 End Class
 
 Module ConnectService
@@ -86,7 +85,6 @@ Module ConnectService
 			Case "Publish"
 				If Not There Then Return "-3"
 				If Current.Holder <> "" Then Return "-2"
-				Current.Published = True
 				Return "0"
 		End Select
 		Return Nothing
