@@ -29,8 +29,6 @@ Module Program
 		Next
 		Dim Listener As New HttpListener()
 		Listener.Prefixes.Add("http://localhost:80/")
-		Listener.AuthenticationSchemes = AuthenticationSchemes.Basic
-		Listener.Realm = "portal"
 		Listener.Start()
 		Console.WriteLine("Portal server on http://localhost/ serving " & Root)
 		Do
@@ -46,11 +44,15 @@ Module Program
 
 	''' <summary>The account (DOMAIN\user, or user) whose Basic credentials came with the request.</summary>
 	Private Function Account(ByVal Context As HttpListenerContext) As String
-		If Context.User Is Nothing Then Return Nothing
-		Dim Identity As HttpListenerBasicIdentity = Context.User.Identity
-		Dim Name As String = Identity.Name.Substring(Identity.Name.IndexOf("\"c) + 1)
+		Dim Header As String = Context.Request.Headers("Authorization")
+		If Header Is Nothing OrElse Not Header.StartsWith("Basic ", StringComparison.OrdinalIgnoreCase) Then Return Nothing
+		Dim Pair As String = System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(Header.Substring(6).Trim()))
+		Dim Colon As Integer = Pair.IndexOf(":"c)
+		If Colon < 0 Then Return Nothing
+		Dim Login As String = Pair.Substring(0, Colon)
+		Dim Name As String = Login.Substring(Login.IndexOf("\"c) + 1)
 		Dim Known As String = Nothing
-		If Passwords.TryGetValue(Name, Known) AndAlso Known = Identity.Password Then Return Users(Name)
+		If Passwords.TryGetValue(Name, Known) AndAlso Known = Pair.Substring(Colon + 1) Then Return Users(Name)
 		Return Nothing
 	End Function
 
