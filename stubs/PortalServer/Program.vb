@@ -71,7 +71,7 @@ Module Program
 		If Address = "/_vti_bin/connectservice.asmx" Then
 			Result = ConnectService.Answer(Call_, User)
 		ElseIf Address.StartsWith("/personal/") AndAlso Address.EndsWith("/_vti_bin/lists.asmx") Then
-			Result = ListsService.Answer(Call_, Address.Split("/"c)(2))
+			Result = ListsService.Answer(Call_, Uri.UnescapeDataString(Context.Request.Url.AbsolutePath).Split("/"c)(2))
 		Else
 			Reply(Context, 404, "text/plain", "Not found")
 			Return
