@@ -66,6 +66,7 @@ int RegOpenKeyExA(unsigned int hKey, const char *lpSubKey, int ulOptions, int sa
 {
 	const char *root = root_name(hKey);
 	char path[2048];
+	int i;
 	if (!root || !phkResult)
 		return ERROR_INVALID_PARAMETER;
 	if (lpSubKey && *lpSubKey)
@@ -74,6 +75,11 @@ int RegOpenKeyExA(unsigned int hKey, const char *lpSubKey, int ulOptions, int sa
 		snprintf(path, sizeof path, "%s", root);
 	if (!find_line(path, NULL, NULL, 0))
 		return ERROR_FILE_NOT_FOUND;
+	for (i = 0; i < opened_count; i++)
+		if (strcasecmp(opened[i], path) == 0) {
+			*phkResult = (unsigned int)(i + 1);
+			return ERROR_SUCCESS;
+		}
 	if (opened_count == MAX_KEYS)
 		return ERROR_INVALID_PARAMETER;
 	opened[opened_count++] = strdup(path);
