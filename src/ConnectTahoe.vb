@@ -167,8 +167,10 @@ Public Class ConnectTahoe
 		AddCheckIn = False
 		AddPublish = False
 		ShowProfileDialog = False
-		' A single slot, index 0. The Ex methods are built around that one handle.
+		' A single slot, index 0. The Ex methods are built around that one handle, and it always
+		' holds a server class: an unconnected one until ConnectOpenEx succeeds.
 		ReDim arrServerClass(0)
+		arrServerClass(0) = New ServerClass1()
 
 		Author = ""
 		Title = ""
@@ -325,7 +327,7 @@ Public Class ConnectTahoe
 			ConnectCloseEx = False
 		Else
 			arrServerClass(0).ConnectClose()
-			arrServerClass(0) = Nothing
+			arrServerClass(0) = New ServerClass1()
 			ConnectCloseEx = True
 		End If
 	End Function

@@ -117,6 +117,9 @@ Public Class PortalTests
 	Public Sub TheExSessionWorksOnHandleZero()
 		Dim Connect As New ConnectTahoe()
 		Connect.ShowDialog = False
+		Assert.Equal(-1, Connect.ConnectOpenEx("localhost", "alice", "", "wrong"))
+		Assert.Equal(CInt(TahoeErrorCode.NoWebService), Connect.GetLastErrorEx(0))
+		Assert.False(Connect.ConnectCloseEx(0))
 		Assert.Equal(0, Connect.ConnectOpenEx("localhost", "alice", "", "secret"))
 		Assert.True(Connect.SetWorkspaceEx(0, "alice"))
 		Assert.True(Connect.IsVersionFolderEx(0, "Docs"))
@@ -128,7 +131,6 @@ Public Class PortalTests
 		Assert.True(Connect.CheckOutEx(0, "Docs", Name))
 		Assert.False(Connect.CheckOutEx(0, "Docs", Name))
 		Assert.Equal(CInt(TahoeErrorCode.CheckOutBeforeSave), Connect.GetLastErrorEx(0))
-		Assert.Equal(-1, Connect.ConnectOpenEx("localhost", "alice", "", "wrong"))
 	End Sub
 
 	<Fact>
@@ -165,5 +167,6 @@ Public Class PortalTests
 		Assert.Equal(CShort(FileStatus.LockByMe), Connect.IsFileStatusEx(0, "Docs", "carol.txt"))
 		Assert.False(Connect.ConnectCloseEx(1))
 		Assert.True(Connect.ConnectCloseEx(0))
+		Assert.False(Connect.ConnectCloseEx(0))
 	End Sub
 End Class
