@@ -334,6 +334,7 @@ Public Class ConnectTahoe
 	Public Function GetLastError() As Integer
 		If ServerClass1 Is Nothing Then
 			ErrorCode = 1007
+			GetLastError = ErrorCode
 		Else
 			' Before any host is set, the connector's own code is returned once and then cleared,
 			' so a second call yields 1.

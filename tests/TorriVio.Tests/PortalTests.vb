@@ -15,6 +15,7 @@ Public Class PortalTests
 		Assert.True(Connect.ConnectOpen("localhost", "alice", "", "secret"))
 		Assert.Equal(CInt(TahoeErrorCode.NoError), Connect.GetLastError())
 		Connect.ConnectClose()
+		Assert.Equal(1007, Connect.GetLastError())
 		Assert.False(Connect.ConnectOpen("localhost", "alice", "", "wrong"))
 		Assert.Equal(CInt(TahoeErrorCode.NoWebService), Connect.GetLastError())
 	End Sub
