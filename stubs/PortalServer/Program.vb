@@ -63,7 +63,8 @@ Module Program
 			Reply(Context, 401, "text/plain", "Unauthorized")
 			Return
 		End If
-		Dim Address As String = Uri.UnescapeDataString(Context.Request.Url.AbsolutePath).ToLowerInvariant()
+		Dim Sent As String = Uri.UnescapeDataString(Context.Request.Url.AbsolutePath)
+		Dim Address As String = Sent.ToLowerInvariant()
 		Dim Request As New XmlDocument()
 		Request.Load(Context.Request.InputStream)
 		Dim Call_ As XmlElement = Request.GetElementsByTagName("Body", "http://schemas.xmlsoap.org/soap/envelope/")(0).FirstChild
@@ -71,7 +72,7 @@ Module Program
 		If Address = "/_vti_bin/connectservice.asmx" Then
 			Result = ConnectService.Answer(Call_, User)
 		ElseIf Address.StartsWith("/personal/") AndAlso Address.EndsWith("/_vti_bin/lists.asmx") Then
-			Result = ListsService.Answer(Call_, Uri.UnescapeDataString(Context.Request.Url.AbsolutePath).Split("/"c)(2))
+			Result = ListsService.Answer(Call_, Sent.Split("/"c)(2))
 		Else
 			Reply(Context, 404, "text/plain", "Not found")
 			Return
