@@ -379,7 +379,7 @@ Public Class ConnectTahoe
 			SetWorkspaceEx = arrServerClass(Handle).SetWorkspace(Workspace)
 		ElseIf Workspace = "" Then
 			SetWorkspaceEx = False
-			arrServerClass(Handle).ErrorCode = 1002
+			If Handle = 0 Then arrServerClass(Handle).ErrorCode = 1002
 		End If
 	End Function
 	Public Function GetWorkspace(ByVal Index As Short, ByRef Workspace As String, ByRef Description As String) As Boolean
@@ -392,11 +392,11 @@ Public Class ConnectTahoe
 	End Function
 
 	Public Function GetWorkspaceEx(ByVal Handle As Short, ByVal Index As Short, ByRef Workspace As String, ByRef Description As String) As Boolean
-		If Handle = 0 And arrServerClass(Handle).HostName <> "" Then
+		If Handle = 0 AndAlso arrServerClass(Handle).HostName <> "" Then
 			GetWorkspaceEx = arrServerClass(Handle).GetWorkspace(Index, Workspace, Description)
 		Else
 			GetWorkspaceEx = False
-			arrServerClass(Handle).ErrorCode = 1
+			If Handle = 0 Then arrServerClass(Handle).ErrorCode = 1
 		End If
 	End Function
 
@@ -424,7 +424,7 @@ Public Class ConnectTahoe
 				IsVersionFolderEx = False
 			End If
 		Else
-			arrServerClass(Handle).ErrorCode = 1
+			If Handle = 0 Then arrServerClass(Handle).ErrorCode = 1
 			IsVersionFolderEx = False
 		End If
 	End Function
@@ -451,7 +451,7 @@ Public Class ConnectTahoe
 				IsFileStatusEx = -1
 			End If
 		Else
-			arrServerClass(Handle).ErrorCode = 1
+			If Handle = 0 Then arrServerClass(Handle).ErrorCode = 1
 			IsFileStatusEx = -1
 		End If
 	End Function
@@ -494,7 +494,7 @@ Public Class ConnectTahoe
 
 	End Function
 	Public Function SaveFileEx(ByVal Handle As Short, ByVal Folder As String, ByVal LocalFolder As String, ByVal File As String) As Boolean
-		If Handle = 0 And arrServerClass(Handle).HostName <> "" Then
+		If Handle = 0 AndAlso arrServerClass(Handle).HostName <> "" Then
 
 			If arrServerClass(Handle).ConnectWorkspace Then
 				If ShowDialog Then
@@ -518,7 +518,7 @@ Public Class ConnectTahoe
 				SaveFileEx = False
 			End If
 		Else
-			arrServerClass(Handle).ErrorCode = 1
+			If Handle = 0 Then arrServerClass(Handle).ErrorCode = 1
 			SaveFileEx = False
 		End If
 
@@ -576,7 +576,7 @@ Public Class ConnectTahoe
 		End If
 	End Function
 	Public Function CheckInEx(ByVal Handle As Short, ByVal Folder As String, ByVal File As String) As Boolean
-		If Handle = 0 And arrServerClass(Handle).HostName <> "" Then
+		If Handle = 0 AndAlso arrServerClass(Handle).HostName <> "" Then
 
 			If arrServerClass(Handle).ConnectWorkspace Then
 				CheckInEx = arrServerClass(Handle).CheckIn(Folder, File)
@@ -584,7 +584,7 @@ Public Class ConnectTahoe
 				CheckInEx = False
 			End If
 		Else
-			arrServerClass(Handle).ErrorCode = 1
+			If Handle = 0 Then arrServerClass(Handle).ErrorCode = 1
 			CheckInEx = False
 		End If
 	End Function
@@ -603,7 +603,7 @@ Public Class ConnectTahoe
 		End If
 	End Function
 	Public Function CheckOutEx(ByVal Handle As Short, ByVal Folder As String, ByVal File As String) As Boolean
-		If Handle = 0 And arrServerClass(Handle).HostName <> "" Then
+		If Handle = 0 AndAlso arrServerClass(Handle).HostName <> "" Then
 
 			If arrServerClass(Handle).ConnectWorkspace Then
 				CheckOutEx = arrServerClass(Handle).CheckOut(Folder, File)
@@ -611,7 +611,7 @@ Public Class ConnectTahoe
 				CheckOutEx = False
 			End If
 		Else
-			arrServerClass(Handle).ErrorCode = 1
+			If Handle = 0 Then arrServerClass(Handle).ErrorCode = 1
 			CheckOutEx = False
 		End If
 	End Function
@@ -624,10 +624,10 @@ Public Class ConnectTahoe
 		End If
 	End Function
 	Public Function WorkspaceDialogExA(ByVal Handle As Short) As Boolean
-		If Handle = 0 And arrServerClass(Handle).HostName <> "" Then
+		If Handle = 0 AndAlso arrServerClass(Handle).HostName <> "" Then
 			WorkspaceDialogExA = arrServerClass(Handle).WorkspaceDialogA()
 		Else
-			arrServerClass(Handle).ErrorCode = 1
+			If Handle = 0 Then arrServerClass(Handle).ErrorCode = 1
 			WorkspaceDialogExA = False
 		End If
 	End Function
@@ -640,10 +640,10 @@ Public Class ConnectTahoe
 		End If
 	End Function
 	Public Function FolderDialogExB(ByVal Handle As Short) As Boolean
-		If Handle = 0 And arrServerClass(Handle).HostName <> "" Then
+		If Handle = 0 AndAlso arrServerClass(Handle).HostName <> "" Then
 			FolderDialogExB = arrServerClass(Handle).FolderDialogB()
 		Else
-			arrServerClass(Handle).ErrorCode = 1
+			If Handle = 0 Then arrServerClass(Handle).ErrorCode = 1
 			FolderDialogExB = False
 		End If
 	End Function
@@ -661,12 +661,12 @@ Public Class ConnectTahoe
 		End If
 	End Function
 	Public Function PublishEx(ByVal Handle As Short, ByVal Folder As String, ByVal File As String) As Boolean
-		If Handle = 0 And arrServerClass(Handle).HostName <> "" Then
+		If Handle = 0 AndAlso arrServerClass(Handle).HostName <> "" Then
 			If arrServerClass(Handle).ConnectWorkspace Then
 				PublishEx = arrServerClass(Handle).Publish(Folder, File)
 			End If
 		Else
-			arrServerClass(Handle).ErrorCode = 1
+			If Handle = 0 Then arrServerClass(Handle).ErrorCode = 1
 			PublishEx = False
 		End If
 	End Function

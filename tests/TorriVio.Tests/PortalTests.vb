@@ -132,6 +132,8 @@ Public Class PortalTests
 		Assert.True(Connect.CheckOutEx(0, "Docs", Name))
 		Assert.False(Connect.CheckOutEx(0, "Docs", Name))
 		Assert.Equal(CInt(TahoeErrorCode.CheckOutBeforeSave), Connect.GetLastErrorEx(0))
+		Assert.False(Connect.CheckOutEx(-1, "Docs", Name))
+		Assert.Equal(CShort(-1), Connect.IsFileStatusEx(-1, "Docs", Name))
 	End Sub
 
 	<Fact>
