@@ -236,6 +236,8 @@ FunctionErrorTrap:
 		Dim nTimeout As Integer
 		Dim strURL As String
 		Dim strMessage As String
+		' Saved before the first call that can fail, so the trap restores the real timeout.
+		nTimeout = m_serConnectService.Timeout
 
 		strURL = PreCreateURL(FolderType.Personal, Folder, FileName)
 		strReturn = 0
@@ -284,7 +286,6 @@ FunctionErrorTrap:
 		' Pre-authentication is turned off and the timeout made infinite only for the upload. The
 		' saved timeout is restored on success, on failure and in the trap.
 		m_serConnectService.PreAuthenticate = False
-		nTimeout = m_serConnectService.Timeout
 		m_serConnectService.Timeout = -1
 		strReturn = m_serConnectService.webAddFile(strURL, bContent)
 		If strReturn <> 0 Then

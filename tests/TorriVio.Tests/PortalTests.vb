@@ -72,6 +72,12 @@ Public Class PortalTests
 		Assert.Equal(CInt(TahoeErrorCode.FileCannotbeOverWrite), Connect.GetLastError())
 		Assert.False(Connect.SaveFile("Docs", Portal.LocalFolder, "no-such-local.txt"))
 		Assert.Equal(CInt(TahoeErrorCode.LocalFileNotExit), Connect.GetLastError())
+		Dim Held As String = Portal.LocalFile("held.txt", "h")
+		Using Open As New IO.FileStream(IO.Path.Combine(Portal.LocalFolder, Held), IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.None)
+			Assert.False(Connect.SaveFile("Docs", Portal.LocalFolder, Held))
+		End Using
+		Assert.True(Connect.SaveFile("Docs", Portal.LocalFolder, Held))
+		Assert.Equal("h", Portal.OnServer("alice/Docs/held.txt"))
 	End Sub
 
 	<Fact>
