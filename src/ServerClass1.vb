@@ -364,7 +364,7 @@ FunctionErrorTrap:
 
 FunctionErrorTrap:
 		CheckIn = False
-		Err.Number = ResultCheckIn
+		If ResultCheckIn <> 0 Then Err.Number = ResultCheckIn
 		If ResultCheckIn = -2 Then
 			Err.Description = "File is not checked in or out."
 		ElseIf ResultCheckIn = -3 Then
@@ -389,7 +389,7 @@ FunctionErrorTrap:
 
 FunctionErrorTrap:
 		CheckOut = False
-		Err.Number = ResultCheckOut
+		If ResultCheckOut <> 0 Then Err.Number = ResultCheckOut
 		If ResultCheckOut = -2 Then
 			Err.Description = "File is not checked in or out."
 		ElseIf ResultCheckOut = -3 Then
@@ -414,7 +414,7 @@ FunctionErrorTrap:
 
 FunctionErrorTrap:
 		Publish = False
-		Err.Number = LResult
+		If LResult <> 0 Then Err.Number = LResult
 		Err.Description = "Publish failed"
 		SetErrorCode()
 	End Function
