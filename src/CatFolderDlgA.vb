@@ -78,7 +78,8 @@ Friend Class CatFolderDlgA
     End Sub
 
     Private Sub CatFolderDlgA_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        OKButton.Enabled = False
+        ' A name given through SetData before the first showing can be confirmed as it is.
+        OKButton.Enabled = Len(CategoryName.Text) > 0
         CatFolderDlgA.DefInstance.Text = LoadResString(129)
         OKButton.Text = LoadResString(122)
         CancelButton_Renamed.Text = LoadResString(107)

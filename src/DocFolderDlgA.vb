@@ -39,7 +39,8 @@ Friend Class DocFolderDlgA
     End Sub
 
     Private Sub DocFolderDlgA_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        OKButton.Enabled = False
+        ' A name given through SetData before the first showing can be confirmed as it is.
+        OKButton.Enabled = Len(FolderName.Text) > 0
 
         DefInstance.Text = LoadResString(125)             'ﾌｫﾙﾀﾞ作成
         OKButton.Text = LoadResString(122)          '登録
