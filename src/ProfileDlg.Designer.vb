@@ -93,7 +93,7 @@ Partial Class ProfileDlg
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 12)
         Me.BackColor = System.Drawing.SystemColors.Control
-        Me.CancelButton = Me.ChangeButton
+        Me.CancelButton = Me.CancelButton_Renamed
         Me.ClientSize = New System.Drawing.Size(381, 184)
         Me.Controls.Add(Me.ListView1)
         Me.Controls.Add(Me.ChangeButton)

@@ -172,12 +172,13 @@ Friend Class ProfileDlg
                 ListView1.ListItems.Clear()
 
                 Do While n > i
+                    index = SearchProperty(arrProperty(i))
+                    ' An unknown property name stops filling before its row is added; rows added
+                    ' so far stay in the list.
+                    If index = -1 Then Exit Sub
+
                     ' Each row is inserted at position 1, ahead of the rows added before it.
                     objItem = ListView1.ListItems.Add(1, , arrProperty(i))
-
-                    index = SearchProperty(arrProperty(i))
-                    ' An unknown property name stops filling; rows added so far stay in the list.
-                    If index = -1 Then Exit Sub
 
                     objItem.Key = PropertyClass(index).URI
                     If PropertyClass(index).IsRequired Then
@@ -314,13 +315,19 @@ ERROR_Renamed:
 
             strItem = VB6.LoadResString(120)
 
-            ' The first empty required value stops the loop; rows before it have already been
-            ' written with Use set.
+            ' The first empty required value stops before any row is written.
             If lvwItem.SubItems(1) = strItem And lvwItem.SubItems(2) = "" Then
                 strItem = Replace(VB6.LoadResString(119), "%", lvwItem.Text)
                 MsgBox((strItem), vbExclamation, lvwItem.Text)
                 Exit Sub
             End If
+            i = i + 1
+        Loop
+
+        ' Every required value is filled, so each row is written with Use set.
+        i = 1
+        Do While n > i
+            lvwItem = ListView1.ListItems(i)
             index = SearchProperty(lvwItem.Default)
             PropertyClass(index).Use = True
             PropertyClass(index).Value = lvwItem.SubItems(2)
