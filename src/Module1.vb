@@ -174,6 +174,8 @@ ErrorFuncEnd:
 		gdatServerStarted = Now
 	End Sub
 	
+	' The check only reads the keys, and all access rights are refused to a standard user.
+	Private Const KEY_READ As Integer = &H20019
 	Public Declare Function RegOpenKeyEx Lib "advapi32.dll"  Alias "RegOpenKeyExA"(ByVal hKey As Integer, ByVal lpSubKey As String, ByVal ulOptions As Integer, ByVal samDesired As Integer, ByRef phkResult As Integer) As Integer
 	Public Declare Function RegQueryValueEx Lib "advapi32.dll"  Alias "RegQueryValueExA"(ByVal hKey As Integer, ByVal lpValueName As String, ByVal lpReserved As Integer, ByRef lpType As Integer, ByVal lpData As Integer, ByRef lpcbData As Integer) As Integer
 	Public Declare Function RegQueryValueEx Lib "advapi32.dll"  Alias "RegQueryValueExA"(ByVal hKey As Integer, ByVal lpValueName As String, ByVal lpReserved As Integer, ByRef lpType As Integer, ByVal lpData As String, ByRef lpcbData As Integer) As Integer
@@ -204,7 +206,7 @@ ErrorFuncEnd:
 		' hold a trailing null and padding.
 		sa = Len(namae)
 		CheckSPPS = True
-		nRtn = RegOpenKeyEx(&H80000002, "SOFTWARE\Classes\Installer\Products\64BB78C5AA2D29747A6372E627A870D9", 0, -1, hKey)
+		nRtn = RegOpenKeyEx(&H80000002, "SOFTWARE\Classes\Installer\Products\64BB78C5AA2D29747A6372E627A870D9", 0, KEY_READ, hKey)
 		If nRtn Then
 			CheckSPPS = False
 		Else 
@@ -218,7 +220,7 @@ ErrorFuncEnd:
 					CheckSPPS = False
 				Else 
 					' The second check uses the HKEY_CLASSES_ROOT view of the same product key.
-					nRtn = RegOpenKeyEx(&H80000000, "Installer\Products\64BB78C5AA2D29747A6372E627A870D9", 0, -1, hKey)
+					nRtn = RegOpenKeyEx(&H80000000, "Installer\Products\64BB78C5AA2D29747A6372E627A870D9", 0, KEY_READ, hKey)
 					If nRtn Then
 						CheckSPPS = False
 					Else 
