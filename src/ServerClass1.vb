@@ -134,7 +134,7 @@ FunctionErrorTrap:
 
 FunctionErrorTrap:
 		IsVersionFolder = False
-		Err.Number = strReturn
+		If strReturn <> 0 Then Err.Number = strReturn
 		Err.Description = "File does not exit."
 		SetErrorCode()
 	End Function
