@@ -45,11 +45,11 @@ Friend Class CategoryDlgA
 		TreeView1.Nodes.Clear()
 
 	End Sub
-	Public Sub SetData(ByVal Connect As ConnectTahoe, ByVal Server As ServerClass1, ByVal Worksapce As String, ByRef Treenodx As ComctlLib.Node )
+	Public Sub SetData(ByVal Connect As ConnectTahoe, ByVal Server As ServerClass1, ByVal Workspace As String, ByRef Treenodx As ComctlLib.Node )
         OKButton.Enabled = False
         CreateButton.Enabled = False
         DeleteButton.Enabled = False
-		strWorkspace = Worksapce
+		strWorkspace = Workspace
 		ConnectObject = Connect
 		ServerClass = Server
 		' Reset here, so a Cancel, which never sets it, leaves it False for the caller.

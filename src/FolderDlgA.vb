@@ -118,8 +118,8 @@ Friend Class FolderDlgA
 	End Sub
 	
 	
-	Public Sub SetData(ByVal Connect As ConnectTahoe, ByVal Server As ServerClass1, ByVal Worksapce As String, ByRef Treenodx As ComctlLib.Node)
-		strWorkspace = Worksapce
+	Public Sub SetData(ByVal Connect As ConnectTahoe, ByVal Server As ServerClass1, ByVal Workspace As String, ByRef Treenodx As ComctlLib.Node)
+		strWorkspace = Workspace
 		ConnectObject = Connect
 		ServerClass = Server
 		' Reset so that closing without OK leaves it False.

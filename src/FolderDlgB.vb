@@ -61,18 +61,18 @@ Partial Friend Class FolderDlgB
 		End If
     End Sub
 
-    Public Sub SetData(ByVal Connect As ConnectTahoe, ByVal Server As ServerClass1, ByVal Worksapce As String, ByRef Treenodx As ComctlLib.Node)
+    Public Sub SetData(ByVal Connect As ConnectTahoe, ByVal Server As ServerClass1, ByVal Workspace As String, ByRef Treenodx As ComctlLib.Node)
         ' An error in any step below ends the method quietly, leaving the later fields as they
         ' were.
-        On Error GoTo L0
-        strWorkspace = Worksapce
+        On Error GoTo SetDataEnd
+        strWorkspace = Workspace
         ConnectObject = Connect
         ServerClass = Server
 
         OKButton.Enabled = False
         ServerClass.SelectFlag = False
         Nodx = Treenodx
-L0:
+SetDataEnd:
 
     End Sub
 End Class

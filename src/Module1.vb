@@ -52,14 +52,14 @@ Module Module1
 	' 機能   : フィールドの有効配列数を取得
 	' 引数   : なし
 	' 戻り値 : 配列数（Short）
-	Public Function GetFieldValueSize1(ByVal Dict As Object, ByVal URI As String) As Short
+	Public Function GetFieldValueSize(ByVal Dict As Object, ByVal URI As String) As Short
 		' Any error, such as a missing field or a non-array Value, returns 0 instead of raising.
 		On Error GoTo ErrorFuncEnd
 		' Count for a zero-based array: UBound 2 gives 3.
-		GetFieldValueSize1 = UBound(Dict.Fields(URI).Value) + 1
+		GetFieldValueSize = UBound(Dict.Fields(URI).Value) + 1
 		Exit Function
 ErrorFuncEnd: 
-		GetFieldValueSize1 = 0
+		GetFieldValueSize = 0
 		Exit Function
 	End Function
 	
@@ -180,12 +180,12 @@ ErrorFuncEnd:
 	Public Declare Function RegQueryValueEx Lib "advapi32.dll"  Alias "RegQueryValueExA"(ByVal hKey As Integer, ByVal lpValueName As String, ByVal lpReserved As Integer, ByRef lpType As Integer, ByVal lpData As Integer, ByRef lpcbData As Integer) As Integer
 	Public Declare Function RegQueryValueEx Lib "advapi32.dll"  Alias "RegQueryValueExA"(ByVal hKey As Integer, ByVal lpValueName As String, ByVal lpReserved As Integer, ByRef lpType As Integer, ByVal lpData As String, ByRef lpcbData As Integer) As Integer
 	Public Declare Function SetWindowPos Lib "user32" (ByVal hwnd As Integer, ByVal hWndInsertAfter As Integer, ByVal x As Integer, ByVal y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer) As Integer
-	Private DEbugID As Integer
+	Private DebugID As Integer
 	
 	Public Function GetDebugID() As Integer
 		' The counter starts at 0, so the first call returns 1 and each later call one more.
-		DEbugID = DEbugID + 1
-		GetDebugID = DEbugID
+		DebugID = DebugID + 1
+		GetDebugID = DebugID
 	End Function
 	
 	''' <summary>
@@ -281,7 +281,7 @@ ErrorFuncEnd:
         Dim FilePath As String        'ファイル名
         Dim ReadOnly_Renamed As Boolean       '書き込み属性
         Dim IsStatus As Short    'ステータス
-        Dim Contnet As String         '内容
+        Dim Content As String         '内容
         Dim Index As Short
         Dim HasProperty As Short
     End Structure

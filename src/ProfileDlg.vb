@@ -259,11 +259,11 @@ ERROR_Renamed:
     ''' The arrays are assigned, not copied, so values stored on OK reach the caller's
     ''' PropertyClass1 objects.
     ''' </summary>
-    Public Sub SetData(ByVal Server As ServerClass1, ByVal Worksapce As String, ByVal arrProfile As Object, ByRef arrProperty As Object, ByVal bNewMode As Boolean)
+    Public Sub SetData(ByVal Server As ServerClass1, ByVal Workspace As String, ByVal arrProfile As Object, ByRef arrProperty As Object, ByVal bNewMode As Boolean)
         Dim Index As Short
         Dim indexMax As Short
 
-        strWorkspace = Worksapce
+        strWorkspace = Workspace
 
         '-- ServerClass のインスタンスの設定  --
         ServerClass = Server
