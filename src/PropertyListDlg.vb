@@ -43,7 +43,7 @@ Friend Class PropertyListDlg
 		Dim Flag As Boolean
 		Dim ArrayCount As Object
 		Dim Count As Object
-		Dim MajorCount As Object
+		Dim ItemIndex As Object
 		ParentClass = Parent_Renamed
 		Text1.Text = ""
         DefInstance.Text = Class_Renamed.PropertyName
@@ -68,14 +68,14 @@ Friend Class PropertyListDlg
             SelCount = List1.Items.Count
             Count = 0
             Do While ArrayCount > Count
-                MajorCount = 0 : Flag = True
+                ItemIndex = 0 : Flag = True
                 ' Stops at the first match, so only the first of two equal list entries is ticked.
-                Do While SelCount > MajorCount And Flag
-                    If VB6.GetItemString(List1, MajorCount) = ValueArray(Count) Then
-                        List1.SetItemChecked(MajorCount, True)
+                Do While SelCount > ItemIndex And Flag
+                    If VB6.GetItemString(List1, ItemIndex) = ValueArray(Count) Then
+                        List1.SetItemChecked(ItemIndex, True)
                         Flag = False
                     End If
-                    MajorCount = MajorCount + 1
+                    ItemIndex = ItemIndex + 1
                 Loop
                 ' A stored value missing from the dictionary is added and ticked; empty parts, as
                 ' in "a,,b", are skipped.
@@ -204,17 +204,17 @@ Friend Class PropertyListDlg
     ''' Exact string match against every list item, including ones added in this session.
     ''' </summary>
     Private Function CheckExistName(ByVal Name_Renamed As String) As Boolean
-        Dim sendCount As Object
-        Dim InitializeCount As Short
+        Dim ItemCount As Object
+        Dim ItemIndex As Short
 
-        sendCount = List1.Items.Count
-        InitializeCount = 0
-        Do While sendCount > InitializeCount
-            If VB6.GetItemString(List1, InitializeCount) = Name_Renamed Then
+        ItemCount = List1.Items.Count
+        ItemIndex = 0
+        Do While ItemCount > ItemIndex
+            If VB6.GetItemString(List1, ItemIndex) = Name_Renamed Then
                 CheckExistName = True
                 Exit Function
             End If
-            InitializeCount = InitializeCount + 1
+            ItemIndex = ItemIndex + 1
         Loop
         CheckExistName = False
     End Function

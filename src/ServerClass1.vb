@@ -117,15 +117,15 @@ FunctionErrorTrap:
 	Public Function IsVersionFolder(ByVal Folder As String) As Boolean
 		IsVersionFolder = False
 		On Error GoTo FunctionErrorTrap
-		Dim strReturn As Integer
+		Dim nReturn As Integer
 		Dim strFolderPath As String
 		If NameCheck(Folder) = False Then
 			ErrorCode = TahoeErrorCode.FolderNotExit
 			Exit Function
 		End If
 		strFolderPath = PreCreateURL(FolderType.Personal, "", Folder)
-		strReturn = m_serConnectService.webFolderExist(strFolderPath)
-		If strReturn = 1 Then
+		nReturn = m_serConnectService.webFolderExist(strFolderPath)
+		If nReturn = 1 Then
 			IsVersionFolder = True
 		Else
 			IsVersionFolder = False
@@ -134,7 +134,7 @@ FunctionErrorTrap:
 
 FunctionErrorTrap:
 		IsVersionFolder = False
-		If strReturn <> 0 Then Err.Number = strReturn
+		If nReturn <> 0 Then Err.Number = nReturn
 		Err.Description = "File does not exit."
 		SetErrorCode()
 	End Function
@@ -145,7 +145,7 @@ FunctionErrorTrap:
 			ErrorCode = TahoeErrorCode.FileNotExit
 			Exit Function
 		End If
-		Dim strReturn As Short
+		Dim nReturn As Short
 		Dim strFileUrl As String
 
 		' A Folder that is already a full http URL is used as given. PreCreateURL is bypassed.
@@ -155,10 +155,10 @@ FunctionErrorTrap:
 			strFileUrl = PreCreateURL(FolderType.Personal, Folder, File)
 		End If
 
-		strReturn = m_serConnectService.webFileStatus(strFileUrl)
+		nReturn = m_serConnectService.webFileStatus(strFileUrl)
 		' Server codes: -1 absent, 1 present and not checked out, 2 or 3 checked out. Any other
 		' code returns 0.
-		Select Case strReturn
+		Select Case nReturn
 			Case -1
 				IsFileStatus = FileStatus.NotExit
 			Case 1
@@ -232,7 +232,7 @@ FunctionErrorTrap:
 
 		Dim bContent() As Byte
 		Dim fileRead As System.IO.FileStream
-		Dim strReturn As Integer
+		Dim nReturn As Integer
 		Dim nTimeout As Integer
 		Dim strURL As String
 		Dim strMessage As String
@@ -240,18 +240,18 @@ FunctionErrorTrap:
 		nTimeout = m_serConnectService.Timeout
 
 		strURL = PreCreateURL(FolderType.Personal, Folder, FileName)
-		strReturn = 0
-		strReturn = IsFileStatus(Folder, FileName)
+		nReturn = 0
+		nReturn = IsFileStatus(Folder, FileName)
 		' Only a file that is absent or checked out by this user may be uploaded. An existing file
 		' that is not checked out, or that is locked by another user, is refused.
-		If strReturn = FileStatus.Normal Or strReturn = FileStatus.LockByOther Then
+		If nReturn = FileStatus.Normal Or nReturn = FileStatus.LockByOther Then
 			Save = False
 			ErrorCode = TahoeErrorCode.FileCannotbeOverWrite
 			Exit Function
 		Else
 			' An existing file in OverWrite mode prompts first. Declining returns True without
 			' uploading; any other mode below None fails.
-			If (strReturn <> FileStatus.NotExit) And (Connect.OverWrite < TahoeOverWrite.None) Then
+			If (nReturn <> FileStatus.NotExit) And (Connect.OverWrite < TahoeOverWrite.None) Then
 				If Connect.OverWrite = TahoeOverWrite.OverWrite Then
 					strMessage = Replace(LoadResString(146), "%", FileName)
 					If MsgBox(strMessage, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, LoadResString(147)) <> MsgBoxResult.Yes Then
@@ -287,8 +287,8 @@ FunctionErrorTrap:
 		' saved timeout is restored on success, on failure and in the trap.
 		m_serConnectService.PreAuthenticate = False
 		m_serConnectService.Timeout = -1
-		strReturn = m_serConnectService.webAddFile(strURL, bContent)
-		If strReturn <> 0 Then
+		nReturn = m_serConnectService.webAddFile(strURL, bContent)
+		If nReturn <> 0 Then
 			m_serConnectService.PreAuthenticate = True
 			m_serConnectService.Timeout = nTimeout
 			ErrorCode = TahoeErrorCode.SaveServerFailed
@@ -309,23 +309,23 @@ FunctionErrorTrap:
 	End Function
 
 	Public Function GetFieldList(ByVal Folder As String, ByVal File As String) As Integer
-		Dim strReturn As Integer
-		strReturn = 0
+		Dim nReturn As Integer
+		nReturn = 0
 		Dim strFileUrl As String
 		strFileUrl = PreCreateURL(FolderType.Personal, Folder, File)
-		strReturn = m_serConnectService.webGetFieldList(strFileUrl)
-		GetFieldList = strReturn
+		nReturn = m_serConnectService.webGetFieldList(strFileUrl)
+		GetFieldList = nReturn
 	End Function
 
 	Public Function GetVersionID(ByVal Folder As String, ByVal File As String) As Integer
 		' Get Version Info
 		On Error GoTo FunctionErrorTrap
-		Dim strReturn As Integer
+		Dim nReturn As Integer
 		Dim strFileUrl As String
 
 		strFileUrl = PreCreateURL(FolderType.Personal, Folder, File)
-		strReturn = m_serConnectService.webGetVersionID(strFileUrl)
-		GetVersionID = strReturn
+		nReturn = m_serConnectService.webGetVersionID(strFileUrl)
+		GetVersionID = nReturn
 		Exit Function
 
 FunctionErrorTrap:
@@ -482,7 +482,7 @@ FunctionErrorTrap:
 
 	Public Function WorkspaceDialogA() As Boolean
 		ErrorCode = TahoeErrorCode.NoError
-		Dim strReturn As Integer
+		Dim nPos As Integer
 		Dim objList As ListService.Lists
 		Dim xndListCollection As Xml.XmlNode
 		Dim xndList As Xml.XmlNode
@@ -496,9 +496,9 @@ FunctionErrorTrap:
 		nodeParent = dlgA.TreeView1.Nodes.Add(, , HostName, HostName, "server")
 
 		On Error GoTo FunctionErrorTrap
-		strReturn = 0
-		strReturn = InStr(1, LoginUser, "\", CompareMethod.Text)
-		strUserName = Right(LoginUser, Len(LoginUser) - strReturn)
+		nPos = 0
+		nPos = InStr(1, LoginUser, "\", CompareMethod.Text)
+		strUserName = Right(LoginUser, Len(LoginUser) - nPos)
 		strUrl = "http://" & HostName & "/" & "personal" & "/" & strUserName
 		' Nodes are added under parents by key. Library titles are keys too, so two libraries
 		' sharing a title raise a duplicate-key error into the trap.
