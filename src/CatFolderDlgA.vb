@@ -89,9 +89,8 @@ Friend Class CatFolderDlgA
     Private Sub OKButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OKButton.Click
         If NameCheck(CategoryName.Text) = False Then
             Dim mes1 As String = Replace(LoadResString(117), "%", LoadResString(131))
-            ' 0 & 48 concatenates to "048", which converts to 48, the exclamation style. The
-            ' dialog stays open for correction.
-            MsgBox(mes1, CType(0 & 48, MsgBoxStyle), LoadResString(131))
+            ' The dialog stays open for correction.
+            MsgBox(mes1, vbOKOnly Or vbExclamation, LoadResString(131))
             Exit Sub
         Else
             CategoryDlgA.DefInstance.OKFlag = True

@@ -210,7 +210,7 @@ Public Class ConnectTahoe
 				ConnectDialog.DefInstance.Label1.Size = New System.Drawing.Size(257, 41)
 				ConnectDialog.DefInstance.ClientSize = New System.Drawing.Size(282, 64)
 				ConnectDialog.DefInstance.Label1.Text = _
-				ConnectDialog.DefInstance.Label1.Text & Chr(13) & Chr(10) & LoadResString(148)
+				ConnectDialog.DefInstance.Label1.Text & vbCrLf & LoadResString(148)
 			End If
 			ConnectDialog.DefInstance.SetData(ServerClass1, "open")
 			ConnectDialog.DefInstance.Timer1.Enabled = True
@@ -273,7 +273,7 @@ Public Class ConnectTahoe
 				ConnectDialog.DefInstance.Label1.Size = New System.Drawing.Size(257, 41)
 				ConnectDialog.DefInstance.ClientSize = New System.Drawing.Size(282, 64)
 				ConnectDialog.DefInstance.Label1.Text = _
-				ConnectDialog.DefInstance.Label1.Text & Chr(13) & Chr(10) & LoadResString(148)
+				ConnectDialog.DefInstance.Label1.Text & vbCrLf & LoadResString(148)
 			End If
 			ConnectDialog.DefInstance.SetData(TahoeServerClass, "open")
 			ConnectDialog.DefInstance.Timer1.Enabled = True

@@ -60,7 +60,7 @@ Friend Class DocFolderDlgA
             '文書またはフォルダに\/:*?<>｜が含まれています。書庫名に%を使用することはできません。
 
             Msg = Replace(LoadResString(117), "%", LoadResString(127))
-            MsgBox(Msg, vbOKOnly & vbExclamation, LoadResString(126))
+            MsgBox(Msg, vbOKOnly Or vbExclamation, LoadResString(126))
             Exit Sub
         End If
 

@@ -35,9 +35,9 @@ Partial Friend Class FolderDlgB
         ' A folder key holds at least two slashes, with the workspace between the first two:
         ' "srv/ws1/docs/a" gives workspace "ws1" and folder "docs/a".
         If oObj.Image <> "work" Then
-            intPos = CShort(InStr(1, oObj.Key, "/", CompareMethod.Text))
+            intPos = InStr(1, oObj.Key, "/", CompareMethod.Text)
             strF = VB.Right(oObj.Key, oObj.Key.Length - intPos)
-            intPos = CShort(InStr(1, strF, "/", CompareMethod.Text))
+            intPos = InStr(1, strF, "/", CompareMethod.Text)
             ConnectObject.SelectWorkspace = VB.Left(strF, intPos - 1)
             ConnectObject.SelectFolder = VB.Right(strF, Len(strF) - intPos)
         Else

@@ -78,7 +78,6 @@ Friend Class ProfileDlg
     Private Sub ChangeButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ChangeButton.Click
         Dim index As Short
         Dim Wndhwnd As Integer
-        Dim lvwItem As ComctlLib.ListItem
 
 
         ' The row is matched to its property by the name it was added with; -1 ends without

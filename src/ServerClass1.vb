@@ -309,23 +309,18 @@ FunctionErrorTrap:
 	End Function
 
 	Public Function GetFieldList(ByVal Folder As String, ByVal File As String) As Integer
-		Dim nReturn As Integer
-		nReturn = 0
 		Dim strFileUrl As String
 		strFileUrl = PreCreateURL(FolderType.Personal, Folder, File)
-		nReturn = m_serConnectService.webGetFieldList(strFileUrl)
-		GetFieldList = nReturn
+		GetFieldList = m_serConnectService.webGetFieldList(strFileUrl)
 	End Function
 
 	Public Function GetVersionID(ByVal Folder As String, ByVal File As String) As Integer
 		' Get Version Info
 		On Error GoTo FunctionErrorTrap
-		Dim nReturn As Integer
 		Dim strFileUrl As String
 
 		strFileUrl = PreCreateURL(FolderType.Personal, Folder, File)
-		nReturn = m_serConnectService.webGetVersionID(strFileUrl)
-		GetVersionID = nReturn
+		GetVersionID = m_serConnectService.webGetVersionID(strFileUrl)
 		Exit Function
 
 FunctionErrorTrap:
@@ -336,11 +331,9 @@ FunctionErrorTrap:
 	Public Function DeleteVersions(ByVal Folder As String, ByVal File As String, ByVal nVerStart As Integer, ByVal nVerEnd As Integer) As Boolean
 		' Delete Version
 		On Error GoTo FunctionErrorTrap
-		Dim blnReturn As Boolean
 		Dim strFolderPath As String
 		strFolderPath = PreCreateURL(FolderType.Personal, Folder, File)
-		blnReturn = m_serConnectService.webDeleteVersions(strFolderPath, nVerStart, nVerEnd)
-		DeleteVersions = blnReturn
+		DeleteVersions = m_serConnectService.webDeleteVersions(strFolderPath, nVerStart, nVerEnd)
 		Exit Function
 
 FunctionErrorTrap:
@@ -680,7 +673,7 @@ FunctionErrorTrap:
 
 				' The key is the row's file ref, and the parent key is the caller's key, so every
 				' node has to be keyed uniquely across the whole tree.
-				treeNode = FolderDlgB.TreeView1.Nodes.Add(strParentName, ComctlLib.TreeRelationshipConstants.tvwChild, shpUrl.ToString, shpName, "folder")
+				treeNode = FolderDlgB.TreeView1.Nodes.Add(strParentName, ComctlLib.TreeRelationshipConstants.tvwChild, shpUrl, shpName, "folder")
 
 				' Recursion runs once per folder level and makes one GetListItems call per folder.
 				' An error at any level sets FolderNotExit in that call's own trap and abandons
