@@ -1,12 +1,3 @@
-Imports Microsoft.VisualBasic.ErrObject
-Imports Microsoft.VisualBasic.DateAndTime
-Imports Microsoft.VisualBasic.Conversion
-Imports Microsoft.VisualBasic.Collection
-Imports Microsoft.VisualBasic
-Imports Microsoft.VisualBasic.Interaction
-Imports Microsoft.VisualBasic.FileSystem
-Imports Microsoft.VisualBasic.Financial
-Imports Microsoft.VisualBasic.Information
 Imports Microsoft.VisualBasic.Compatibility.VB6.Support
 ''' <summary>
 ''' COM clients bind to these three GUIDs. Changing any of them breaks existing registrations and
